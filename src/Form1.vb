@@ -20,8 +20,8 @@ Public Class Form1
         Chart1.Series("Series").ChartType = DataVisualization.Charting.SeriesChartType.FastLine
         ' Sizes the form from the printer's printable area, using its width for the form's height
         ' so the form prints in landscape.
-        Me.Height = PrintDocument1.PrinterSettings.DefaultPageSettings.PrintableArea.Width * 0.95
-        Me.Width = PrintDocument1.PrinterSettings.DefaultPageSettings.PrintableArea.Height * 0.95
+        Me.Height = printable_area().Width * 0.95
+        Me.Width = printable_area().Height * 0.95
         PrintDocument1.PrinterSettings.DefaultPageSettings.Landscape = True
         Chart1.Width = Me.Width
         Chart1.Height = Me.Height - 40
@@ -101,8 +101,8 @@ Public Class Form1
     ''' Width and height are swapped to give a landscape shape that matches the landscape page.
     ''' </summary>
     Private Sub Form1_Resize(sender As Object, e As System.EventArgs) Handles Me.Resize
-        Me.Height = PrintDocument1.PrinterSettings.DefaultPageSettings.PrintableArea.Width * 0.8
-        Me.Width = PrintDocument1.PrinterSettings.DefaultPageSettings.PrintableArea.Height * 0.8
+        Me.Height = printable_area().Width * 0.8
+        Me.Width = printable_area().Height * 0.8
         PrintDocument1.PrinterSettings.DefaultPageSettings.Landscape = True
         Chart1.Width = Me.Width
         Chart1.Height = Me.Height - 40
@@ -135,6 +135,17 @@ Public Class Form1
         TextBox6.Left = PictureBox1.Left + 100
         TextBox6.Top = PictureBox1.Top + 117
     End Sub
+
+    ''' <summary>
+    ''' The printer's printable area. Mono leaves it empty, and there the page's paper size stands
+    ''' in for it.
+    ''' </summary>
+    Private Function printable_area() As RectangleF
+        printable_area = PrintDocument1.PrinterSettings.DefaultPageSettings.PrintableArea
+        If printable_area.IsEmpty Then
+            printable_area = New RectangleF(0, 0, PrintDocument1.PrinterSettings.DefaultPageSettings.PaperSize.Width, PrintDocument1.PrinterSettings.DefaultPageSettings.PaperSize.Height)
+        End If
+    End Function
 
     Private Sub ToolStripLabel2_Click(sender As System.Object, e As System.EventArgs)
 
