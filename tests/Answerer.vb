@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The program's forms and boxes share one screen, so the tests run one at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Answers the program's modal boxes as a user would while a test clicks its menu items: each
 ''' message box with OK, and each file or print dialog with its Open, Save or OK button.
