@@ -38,7 +38,8 @@ Namespace Microsoft.VisualBasic.PowerPacks.Printing
                     If PrinterSettings IsNot Nothing Then document.PrinterSettings = PrinterSettings
                     document.PrinterSettings.PrintToFile = (PrintAction = PrintAction.PrintToFile)
                     If PrintFileName IsNot Nothing Then document.PrinterSettings.PrintFileName = PrintFileName
-                    document.DefaultPageSettings.Landscape = client.Width > client.Height
+                    ' The page is laid out as the printer's default page, landscape where Form1 set it.
+                    document.DefaultPageSettings.Landscape = document.PrinterSettings.DefaultPageSettings.Landscape
                     document.PrintController = New StandardPrintController
                     AddHandler document.PrintPage, Sub(sender, e)
                                                        ' Fitted inside the margins, keeping its shape.
