@@ -5,10 +5,18 @@ Imports System.Reflection
 
 ''' <summary>
 ''' Answers the program's modal boxes as a user would while a test clicks its menu items: each
-''' message box with OK, and each file or print dialog with its Open, Save or OK button.
+''' message box with OK, and each file or print dialog with its Open, Save or OK button; and reads
+''' Form1's chart.
 ''' </summary>
 Module Answerer
-    Private messages As New List(Of String)
+    Private messages As List(Of String)
+
+    ''' <summary>
+    ''' The Y values that Form1's chart plots, in order.
+    ''' </summary>
+    Public Function chart_points(form As Form1) As Double()
+        chart_points = form.Chart1.Series("Series").Points.Select(Function(point) point.YValues(0)).ToArray()
+    End Function
 
     ''' <summary>
     ''' Runs the action, then waits up to the given seconds for the message wait_for. Returns the

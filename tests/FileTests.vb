@@ -31,15 +31,11 @@ Public Class FileTests
         shown = {form.TextBox1.Text, form.TextBox2.Text, form.TextBox3.Text, form.TextBox4.Text, form.TextBox5.Text, form.TextBox6.Text}
     End Function
 
-    Private Function points() As Double()
-        points = form.Chart1.Series("Series").Points.Select(Function(point) point.YValues(0)).ToArray()
-    End Function
-
     <Fact>
     Public Sub open_plots_a_results_file_and_refuses_any_other()
         Assert.Empty(open_file(write_file("good.csv", {"PKPD"}.Concat(details).Concat({" 12.6 ", "12.4", "11.9"}).ToArray())))
         Assert.Equal(details, shown())
-        Assert.Equal({12.6, 12.4, 11.9}, points())
+        Assert.Equal({12.6, 12.4, 11.9}, chart_points(form))
 
         Assert.Equal({"File Selected is not valid Battery Discharger results"}, open_file(write_file("other.csv", {"PKPX"}.Concat(details).ToArray())))
         Assert.Equal({"", "", "", "", "", ""}, shown())
@@ -62,6 +58,6 @@ Public Class FileTests
         Call form.NewToolStripMenuItem.PerformClick()
         Call open_file(saved)
         Assert.Equal(details, shown())
-        Assert.Equal({12.6, 12.4, 11.9}, points())
+        Assert.Equal({12.6, 12.4, 11.9}, chart_points(form))
     End Sub
 End Class

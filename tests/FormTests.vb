@@ -15,8 +15,7 @@ Public Class FormTests
     Public Sub start_sizes_the_window_and_shows_200_zero_points()
         Dim ports As Integer = IO.Ports.SerialPort.GetPortNames().Length
         Dim messages As List(Of String) = answer(Sub() form.Show())
-        Assert.Equal(200, form.Chart1.Series("Series").Points.Count)
-        Assert.All(form.Chart1.Series("Series").Points, Sub(point) Assert.Equal(0, point.YValues(0)))
+        Assert.Equal(Enumerable.Repeat(0.0, 200), chart_points(form))
         Assert.True(form.PictureBox1.Visible And form.TextBox1.Visible)
         Assert.InRange(form.Height, 100, form.Width - 1)
         Assert.Equal({ports & " Serial Port(s) Found. Select relevant port from Configuration Menu"}, messages)
@@ -30,8 +29,7 @@ Public Class FormTests
         Assert.Equal("111:11", form.TextBox5.Text)
         form.NewToolStripMenuItem.PerformClick()
         Assert.Equal("", form.TextBox1.Text & form.TextBox5.Text & form.TextBox6.Text)
-        Assert.Equal(200, form.Chart1.Series("Series").Points.Count)
-        Assert.All(form.Chart1.Series("Series").Points, Sub(point) Assert.Equal(0, point.YValues(0)))
+        Assert.Equal(Enumerable.Repeat(0.0, 200), chart_points(form))
     End Sub
 
     <Fact>

@@ -65,10 +65,10 @@ Public Class SerialTests
         port_items = {form.CommsMenuItem, form.Comm2MenuItem, form.Comm3MenuItem, form.Comm4MenuItem, form.Comm5MenuItem}
     End Function
 
-    Private Function scan_and_choose_device() As List(Of String)
-        scan_and_choose_device = answer(Sub() form.Scanserialports.PerformClick())
+    Private Sub scan_and_choose_device()
+        Call answer(Sub() form.Scanserialports.PerformClick())
         port_items().First(Function(item) item.Text = device_port).PerformClick()
-    End Function
+    End Sub
 
     Private Function retrieve(Optional wait_for As String = Nothing) As List(Of String)
         retrieve = answer(Sub() form.RetrieveDataToolStripMenuItem.PerformClick(), wait_for, 20)
@@ -100,7 +100,7 @@ Public Class SerialTests
         Assert.Equal({"Download Complete"}, answer(Sub() raise.Invoke(port, {arguments}), "Download Complete"))
         Assert.Equal("123:45", form.TextBox5.Text)
         Assert.Equal("15:09:14 02:30", form.TextBox6.Text)
-        Assert.Equal({12.6, 12.0, 11.5}, form.Chart1.Series("Series").Points.Select(Function(point) point.YValues(0)))
+        Assert.Equal({12.6, 12.0, 11.5}, chart_points(form))
     End Sub
 
     <Fact>
