@@ -183,6 +183,8 @@ WrongCalled:
             GoTo dont_load_file
         End If
         FileOpen(1, OpenFileDialog1.FileName, OpenMode.Input, OpenAccess.Default)
+        ' A file that ends early or holds a line that is not a voltage lands in not_valid_file.
+        On Error GoTo not_valid_file
         TextBox1.Text = ""
         TextBox2.Text = ""
         TextBox3.Text = ""
@@ -221,6 +223,10 @@ WrongCalled:
         FileClose(1)
         Call show_customer()
 Dont_load_file:
+        Exit Sub
+not_valid_file:
+        FileClose(1)
+        MsgBox("File Selected is not valid Battery Discharger results", MsgBoxStyle.Critical)
     End Sub
 
     ''' <summary>

@@ -33,6 +33,8 @@ Public Class FileTests
 
     <Fact>
     Public Sub open_plots_a_results_file_and_refuses_any_other()
+        ' A file that ends early is refused and closed, so the next one opens.
+        Assert.Equal({"File Selected is not valid Battery Discharger results"}, open_file(write_file("short.csv", "PKPD", "R1", "Main Dealer")))
         Assert.Empty(open_file(write_file("good.csv", {"PKPD"}.Concat(details).Concat({" 12.6 ", "12.4", "11.9"}).ToArray())))
         Assert.Equal(details, shown())
         Assert.Equal({12.6, 12.4, 11.9}, chart_points(form))
