@@ -234,8 +234,6 @@ not_valid_file:
     ''' </summary>
     Private Sub SaveAsToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles SaveAsToolStripMenuItem.Click
         Dim loop_cnt As Object
-        Dim savefilename As Object
-        Dim add_zeros As Object
         ' TextBox5 and TextBox6 are filled only by a download or an opened file, so they show
         ' whether there are results. Text boxes 1 to 4 are entered by the user.
         If TextBox6.Text = "" Or TextBox5.Text = "" Then
@@ -250,7 +248,6 @@ not_valid_file:
             If SaveFileDialog1.ShowDialog() <> Windows.Forms.DialogResult.OK Then
             GoTo dont_save_file
         End If
-            savefilename = SaveFileDialog1.FileName
             If SaveFileDialog1.FileName = "" Then
             GoTo dont_save_file
         End If
@@ -267,7 +264,6 @@ not_valid_file:
         ' Stops at the first entry that is not above zero. clear_results sets all 200 entries to
         ' zero before each load, so entries past the last sample end the list.
         Do While test_result(loop_cnt) > 0
-            add_zeros = test_result(loop_cnt)
             PrintLine(1, test_result(loop_cnt))
 
             loop_cnt = loop_cnt + 1
@@ -552,7 +548,6 @@ Oops:
     ''' </summary>
     Sub ProcessSerialData(ByVal Buffer As String)
         Dim buffer_length As Integer
-        Dim comms_cnt As String
         Dim loop_cnt As Object
         buffer_length = Len(Buffer)
         If buffer_length < 17 Then
@@ -662,7 +657,6 @@ Oops:
         TextBox6.Text = run_tens_date & run_date & ":" & run_tens_month & run_month & ":" & run_tens_year & run_year & " " & testt_tens_hours & testt_hours & ":" & testt_tens_minutes & testt_minutes
         Label8.Text = testt_tens_hours & testt_hours & ":" & testt_tens_minutes & testt_minutes
         Call show_customer()
-        comms_cnt = Buffer
 
         MsgBox("Download Complete")
 
