@@ -170,7 +170,6 @@ WrongCalled:
     ''' </summary>
     Private Sub OpenToolStripMenuItem_Click(sender As System.Object, e As System.EventArgs) Handles OpenToolStripMenuItem.Click
         Dim loop_cnt As Object
-        Dim input_values As Object
         Dim file_format As String
         Call Chart1.Series("Series").Points.Clear()
         Call clear_results()
@@ -209,11 +208,9 @@ WrongCalled:
         TextBox6.Text = LineInput(1)
         Chart1.Series("Series").Points.Clear()
         loop_cnt = 0
-        input_values = 0
         Do While Not EOF(1)
             test_result(loop_cnt) = LineInput(1)
-            input_values = test_result(loop_cnt)
-            Chart1.Series("Series").Points.AddY(input_values)
+            Chart1.Series("Series").Points.AddY(test_result(loop_cnt))
             loop_cnt = loop_cnt + 1
         Loop
         ' A file with no voltage lines still leaves one zero point on the chart.
@@ -445,11 +442,9 @@ Oops:
     ''' </summary>
     Private Sub clear_graph()
         Dim loop_cnt As Integer
-        Dim plot_start As Object
 
         For loop_cnt = 0 To 199
-            plot_start = 0
-            Chart1.Series("Series").Points.AddY(plot_start)
+            Chart1.Series("Series").Points.AddY(0)
         Next
     End Sub
 
